@@ -64,7 +64,7 @@ namespace WallpaperChanger
 
 		private void getSettings()
 		{
-			object[] itemArr;
+			string[] itemArr;
 
 			// Get timed or random
 			if (settings.isTimed() == true)
@@ -84,7 +84,7 @@ namespace WallpaperChanger
 			}
 
 			// Set all the directories
-			itemArr = new object[settings.getItems().Count];
+			itemArr = new string[settings.getItems().Count];
 			settings.getItems().CopyTo(itemArr, 0);
 
 			// set all the images
@@ -180,6 +180,33 @@ namespace WallpaperChanger
 		}
 		#endregion
 		#region Constructors
+
+		public Program()
+		{
+			about = new AboutForm();
+			settings = new SettingsForm();
+
+			ContextMenu menu = new ContextMenu();
+			menu.MenuItems.Add("Change", new EventHandler(change_Click));
+			menu.MenuItems.Add("Options", new EventHandler(options_Click));
+			menu.MenuItems.Add("About", new EventHandler(about_Click));
+			menu.MenuItems.Add("Exit", new EventHandler(exit_Click));
+
+			nIcon = new NotifyIcon();
+			nIcon.Icon = settings.Icon;
+			nIcon.Text = "Wallpaper Changer";
+			nIcon.ContextMenu = menu;
+			nIcon.BalloonTipClicked += new EventHandler(options_Click);
+
+			getSettings();
+			child = new Thread(new ThreadStart(go));
+		}
+
+		[STAThread]
+		static void Main()
+		{
+			new Program().run();
+		}
 
 		public void run()
 		{
