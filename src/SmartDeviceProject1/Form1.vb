@@ -10,7 +10,7 @@ Public Class Form1
     ''' Folder of the running assembly with a trailing backslash. All four .dat settings files are
     ''' read from and written to this folder.
     ''' </summary>
-    Dim executablePath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) & "\"
+    Dim executablePath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\"
     Public Shared SPI_SETDESKTOPWALLPAPER As Integer = 242
     ''' <summary>
     ''' Sent to the desktop window with SPI_SETDESKTOPWALLPAPER as wParam after the Today "Wall"
