@@ -53,9 +53,8 @@ namespace WallpaperChanger
 					// sleep
 					Monitor.Enter(nIcon);
 					// Wait releases the lock while sleeping; a PulseAll from change_Click or
-					// options_Click ends it early. The uint is cast to int, so the wait ceiling is
-					// int.MaxValue milliseconds.
-					Monitor.Wait(nIcon, (int)interval); // Blocked
+					// options_Click ends it early. The wait ceiling is int.MaxValue milliseconds.
+					Monitor.Wait(nIcon, (int)Math.Min(interval, int.MaxValue)); // Blocked
 					Monitor.Exit(nIcon);
 				}
 				while (child.IsAlive == true);

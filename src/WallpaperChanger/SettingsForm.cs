@@ -136,12 +136,12 @@ namespace WallpaperChanger
 			dList.Items.Clear();
 			dList.Items.AddRange(carbonCopy.items);
 			recurse.Checked = carbonCopy.recurse;
-			// Select is used rather than setting Checked so the radio pair's CheckedChanged
-			// handlers re-enable or disable the time fields.
+			// Setting Checked also raises the radio pair's CheckedChanged handlers, which re-enable
+			// or disable the time fields.
 			if (carbonCopy.timed == true)
-				timed.Select();
+				timed.Checked = true;
 			else
-				random.Select();
+				random.Checked = true;
 			// The stored values came from these same controls, so they stay within each control's
 			// Minimum and Maximum.
 			numHours.Value = carbonCopy.hours;
@@ -728,13 +728,13 @@ namespace WallpaperChanger
 		{
 			if (dList.SelectedItems.Count == 0)
 				return;
-			// Removing an item shrinks SelectedItems, so the loop always takes index 0 until
-			// nothing stays selected.
-			do
-			{
-				dList.Items.Remove(dList.SelectedItems[0]);
-			}
-			while (dList.SelectedItems.Count != 0);
+			// The selection is copied and cleared first, so each selected folder is removed by
+			// value, whatever the list does with the selected indices of the items that move up.
+			object[] selected = new object[dList.SelectedItems.Count];
+			dList.SelectedItems.CopyTo(selected, 0);
+			dList.ClearSelected();
+			foreach (object item in selected)
+				dList.Items.Remove(item);
 		}
 
 		/// <summary>
