@@ -562,7 +562,7 @@ oprava:
     ''' <summary>
     ''' Picks up a colour chosen on Form3 when focus comes back to this form.
     ''' </summary>
-    Private Sub Form1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub Form1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus, MyBase.Activated
         'barva
         background = Form3.Button1.BackColor
         Button1.BackColor = background

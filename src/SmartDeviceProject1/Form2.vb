@@ -10,7 +10,7 @@ Public Class Form2
             For Each strDir As String In System.IO.Directory.GetDirectories(FolderPath)
                 ' The node shows only the last path segment; the full path goes in Tag, which the
                 ' expand, select and add handlers read back.
-                Dim TempNode As TreeNode = TNode.Nodes.Add(strDir.Substring(strDir.LastIndexOf("\"c) + 1))
+                Dim TempNode As TreeNode = TNode.Nodes.Add(strDir.Substring(strDir.LastIndexOf(Path.DirectorySeparatorChar) + 1))
                 TempNode.Tag = strDir
                 ' This placeholder makes the node expandable without reading its subfolders yet.
                 ' Its text must match the checks in AfterSelect and BeforeExpand.
@@ -24,9 +24,10 @@ Public Class Form2
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The root node has no Tag, and its folders are read at once rather than lazily.
+        ' The root node has no Tag, and its folders are read at once rather than lazily. The root
+        ' and the separator are the host's: "\" on Windows.
         Dim TempNode As TreeNode = TreeView1.Nodes.Add("(Root)")
-        AddAllFolders(TempNode, "\")
+        AddAllFolders(TempNode, Path.DirectorySeparatorChar)
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
@@ -53,9 +54,9 @@ Public Class Form2
         ' stay in the list.
         On Error GoTo EndSub
 
-        ' Appending "\" makes GetDirectoryName return the folder itself, e.g. "\My Documents"
-        ' gives "\My Documents".
-        For Each fi As String In Directory.GetFiles(Path.GetDirectoryName(CStr(TreeView1.SelectedNode.Tag) & "\"))
+        ' Appending the separator makes GetDirectoryName return the folder itself, e.g.
+        ' "\My Documents\" gives "\My Documents".
+        For Each fi As String In Directory.GetFiles(Path.GetDirectoryName(CStr(TreeView1.SelectedNode.Tag) & Path.DirectorySeparatorChar))
             Dim fInfo As New FileInfo(fi)
             Select Case fInfo.Extension.ToLower()
                 ' The extension is lower-cased, so ".JPG" matches. Keep this list in step with
@@ -73,7 +74,7 @@ EndSub:
 
     Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         If CheckBox1.Checked = True Then
-            GetFiles(TreeView1.SelectedNode.Tag.ToString & "\")
+            GetFiles(TreeView1.SelectedNode.Tag.ToString & Path.DirectorySeparatorChar)
         Else
             Add()
         End If
