@@ -15,6 +15,7 @@ namespace WallpaperChanger
 		private readonly AboutForm about;
 		private readonly SettingsForm settings;
 		private readonly NotifyIcon nIcon;
+		private readonly SynchronizationContext ui;
 		#endregion
 
 		#region Public Methods
@@ -44,8 +45,13 @@ namespace WallpaperChanger
 					// change picture
 					if (images.Count == 0)
 					{
-						nIcon.ShowBalloonTip(1000, "No Pictures", "No images were set to change the desktop wallpaper.\n" +
-											 "Click here to set your directories.", ToolTipIcon.Error);
+						// Posted to the thread that runs the message loop, the only one whose windows
+						// are shown and clicked here.
+						ui.Post(delegate
+						{
+							nIcon.ShowBalloonTip(1000, "No Pictures", "No images were set to change the desktop wallpaper.\n" +
+												 "Click here to set your directories.", ToolTipIcon.Error);
+						}, null);
 					}
 					else
 						changeWallpaper();
@@ -196,6 +202,7 @@ namespace WallpaperChanger
 			nIcon.Text = "Wallpaper Changer";
 			nIcon.ContextMenu = menu;
 			nIcon.BalloonTipClicked += new EventHandler(options_Click);
+			ui = SynchronizationContext.Current;
 
 			getSettings();
 			child = new Thread(new ThreadStart(go));

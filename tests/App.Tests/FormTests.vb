@@ -18,6 +18,11 @@ Public Class FormTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Reset()
+        Directory.Delete(folder, True)
+    End Sub
+
+    Private Sub Reset()
         main.Timer1.Enabled = False
         main.Timer2.Enabled = False
         My.Forms.Form1 = Nothing
@@ -129,7 +134,7 @@ Public Class FormTests
         My.Forms.Form3.TrackBar3.Value = 33
 
         Assert.Equal({"Are you sure?"}, Answer(DialogResult.Yes, Sub() Click(main, "Button5_Click")))
-        Dispose()
+        Reset()
         main = My.Forms.Form1
         main.loadx()
 

@@ -26,6 +26,7 @@ public class ProgramTests : IDisposable
 	public void Dispose()
 	{
 		Environment.CurrentDirectory = oldDir;
+		Directory.Delete(dir, true);
 	}
 
 	#region Helpers
