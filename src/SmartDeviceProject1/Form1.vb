@@ -466,10 +466,9 @@ oprava:
                 Exit Sub
             Else
                 ' For example, 0 h 1 min 30 s gives 90000 ms. The largest possible value,
-                ' 23:59:59, is 86399000 ms.
-                Timer1.Interval = (NumericUpDown3.Value * 3600000) + (NumericUpDown1.Value * 60000) + (NumericUpDown2.Value * 1000)
-                ' Intervals under 30 s are raised to 30000 ms, as Label5 tells the user.
-                If Timer1.Interval < 30000 Then Timer1.Interval = 30000
+                ' 23:59:59, is 86399000 ms. Intervals under 30 s, 0 among them, are raised to
+                ' 30000 ms before they reach the timer, as Label5 tells the user.
+                Timer1.Interval = Math.Max((NumericUpDown3.Value * 3600000) + (NumericUpDown1.Value * 60000) + (NumericUpDown2.Value * 1000), 30000)
                 Timer1.Enabled = True
             End If
         End If

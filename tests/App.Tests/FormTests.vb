@@ -290,7 +290,6 @@ Public Class FormTests
         Assert.DoesNotContain(False, Locked())
 
         main.ListBox1.Items.Add(Picture("b.png", 4, 4))
-        main.NumericUpDown2.Value = 10
         Click(main, "Button1_Click")
         Assert.True(main.Timer1.Enabled)
         Assert.Equal(30000, main.Timer1.Interval)
