@@ -17,7 +17,7 @@ tray: stubs
 
 pocketpc: stubs
 	dotnet build src/App.vbproj
-	mono src/bin/Debug/net48/App.exe
+	cd src/bin/Debug/net48 && mono App.exe
 
 stubs:
 	$(MAKE) -C stubs

@@ -199,7 +199,6 @@ namespace WallpaperChanger
 
 			nIcon = new NotifyIcon();
 			nIcon.Icon = settings.Icon;
-			nIcon.Text = "Wallpaper Changer";
 			nIcon.ContextMenu = menu;
 			nIcon.BalloonTipClicked += new EventHandler(options_Click);
 			ui = SynchronizationContext.Current;

@@ -94,6 +94,7 @@ Public Class FormTests
         File.WriteAllLines(Path.Combine(exeFolder, "timerdata.dat"), {"1", "2", "3", "1", "3", "2", "1", "0", "0", "0", "1", a, "", "", "", b, "1", "1", "0"})
         File.WriteAllLines(Path.Combine(exeFolder, "timedata.dat"), Enumerable.Repeat(New Date(2026, 1, 1, 8, 30, 0).ToString(), 10))
         File.WriteAllLines(Path.Combine(exeFolder, "coldata.dat"), {"10", "20", "30"})
+        Registry.SetValue(Today, "Wall", b)
         main.Show()
         main.Hide()
 
@@ -106,7 +107,7 @@ Public Class FormTests
         Assert.True(main.RadioButton6.Checked)
         Assert.Equal({"a", "b"}, {main.Button8.Text, main.Button12.Text})
         Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb(), main.Button1.BackColor.ToArgb())
-        Assert.Equal("2", main.Label18.Text)
+        Assert.Equal({GetField("resx") & "x" & GetField("resy"), "b", "2"}, {main.Label10.Text, main.Label14.Text, main.Label18.Text})
     End Sub
 
     <Fact>
