@@ -81,6 +81,15 @@ Public Class FormTests
         End Using
     End Function
 
+    Private Function Boxes() As CheckBox()
+        Return {main.CheckBox1, main.CheckBox2, main.CheckBox3, main.CheckBox4, main.CheckBox5, main.CheckBox6, main.CheckBox7, main.CheckBox8, main.CheckBox9}
+    End Function
+
+    Private Function Pickers() As DateTimePicker()
+        Return {main.DateTimePicker1, main.DateTimePicker2, main.DateTimePicker3, main.DateTimePicker4, main.DateTimePicker5,
+                main.DateTimePicker6, main.DateTimePicker7, main.DateTimePicker8, main.DateTimePicker9, main.DateTimePicker10}
+    End Function
+
     Private Function Locked() As Boolean()
         Return {main.bt1.Enabled, main.bt2.Enabled, main.bt3.Enabled, main.bt6.Enabled, main.bt7.Enabled,
                 main.RadioButton5.Enabled, main.NumericUpDown1.Enabled, main.Button8.Enabled, main.DateTimePicker10.Enabled}
@@ -100,9 +109,7 @@ Public Class FormTests
 
         Assert.Equal({a, b}, main.ListBox1.Items.Cast(Of String)())
         Assert.Equal({1D, 2D, 3D}, {main.NumericUpDown3.Value, main.NumericUpDown1.Value, main.NumericUpDown2.Value})
-        Assert.Equal({True, True, False, False, False, True, True, True, False},
-                     {main.CheckBox1.Checked, main.CheckBox2.Checked, main.CheckBox3.Checked, main.CheckBox4.Checked, main.CheckBox5.Checked,
-                      main.CheckBox6.Checked, main.CheckBox7.Checked, main.CheckBox8.Checked, main.CheckBox9.Checked})
+        Assert.Equal({True, True, False, False, False, True, True, True, False}, Boxes().Select(Function(box) box.Checked))
         Assert.True(main.RadioButton3.Checked)
         Assert.True(main.RadioButton6.Checked)
         Assert.Equal({"a", "b"}, {main.Button8.Text, main.Button12.Text})
@@ -116,19 +123,16 @@ Public Class FormTests
         main.NumericUpDown3.Value = 4
         main.NumericUpDown1.Value = 5
         main.NumericUpDown2.Value = 6
-        Dim boxes As CheckBox() = {main.CheckBox1, main.CheckBox2, main.CheckBox3, main.CheckBox4, main.CheckBox5, main.CheckBox6, main.CheckBox7, main.CheckBox8, main.CheckBox9}
         For i As Integer = 0 To 8
-            boxes(i).Checked = (i Mod 2 = 0)
+            Boxes()(i).Checked = (i Mod 2 = 0)
         Next
         main.RadioButton4.Checked = True
         main.RadioButton6.Checked = True
         For i As Integer = 1 To 5
             SetField("img" & i, Path.Combine(folder, "w" & i & ".jpg"))
         Next
-        Dim pickers As DateTimePicker() = {main.DateTimePicker1, main.DateTimePicker2, main.DateTimePicker3, main.DateTimePicker4, main.DateTimePicker5,
-                                           main.DateTimePicker6, main.DateTimePicker7, main.DateTimePicker8, main.DateTimePicker9, main.DateTimePicker10}
         For i As Integer = 0 To 9
-            pickers(i).Value = New Date(2026, 1, 1, i, 2 * i, 0)
+            Pickers()(i).Value = New Date(2026, 1, 1, i, 2 * i, 0)
         Next
         My.Forms.Form3.TrackBar1.Value = 11
         My.Forms.Form3.TrackBar2.Value = 22
@@ -141,17 +145,14 @@ Public Class FormTests
 
         Assert.Equal({"p1.jpg", "p2.jpg"}, main.ListBox1.Items.Cast(Of String)())
         Assert.Equal({4D, 5D, 6D}, {main.NumericUpDown3.Value, main.NumericUpDown1.Value, main.NumericUpDown2.Value})
-        boxes = {main.CheckBox1, main.CheckBox2, main.CheckBox3, main.CheckBox4, main.CheckBox5, main.CheckBox6, main.CheckBox7, main.CheckBox8, main.CheckBox9}
-        Assert.Equal({True, False, True, False, True, False, True, False, True}, boxes.Select(Function(box) box.Checked))
+        Assert.Equal({True, False, True, False, True, False, True, False, True}, Boxes().Select(Function(box) box.Checked))
         Assert.True(main.RadioButton4.Checked)
         Assert.True(main.RadioButton6.Checked)
         For i As Integer = 1 To 5
             Assert.Equal(Path.Combine(folder, "w" & i & ".jpg"), GetField("img" & i))
         Next
-        pickers = {main.DateTimePicker1, main.DateTimePicker2, main.DateTimePicker3, main.DateTimePicker4, main.DateTimePicker5,
-                   main.DateTimePicker6, main.DateTimePicker7, main.DateTimePicker8, main.DateTimePicker9, main.DateTimePicker10}
         For i As Integer = 0 To 9
-            Assert.Equal(New Date(2026, 1, 1, i, 2 * i, 0), pickers(i).Value)
+            Assert.Equal(New Date(2026, 1, 1, i, 2 * i, 0), Pickers()(i).Value)
         Next
         Assert.Equal({11, 22, 33}, {My.Forms.Form3.TrackBar1.Value, My.Forms.Form3.TrackBar2.Value, My.Forms.Form3.TrackBar3.Value})
         Assert.Equal(Color.FromArgb(11, 22, 33).ToArgb(), CType(GetField("background"), Color).ToArgb())
