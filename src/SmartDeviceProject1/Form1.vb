@@ -286,8 +286,8 @@ oprava:
     End Function
 
     ''' <summary>
-    ''' Renders FileWall in the chosen scale mode and saves it. Returns 1 only when the final save
-    ''' fails, which tells ChangeWall to leave the registry alone.
+    ''' Renders FileWall in the chosen scale mode and saves it. Returns 1 when the final save fails
+    ''' or a read error ends in Cancel, which tells ChangeWall to leave the registry alone.
     ''' </summary>
     Function PictureSettings() As Double
         ' Turns the mode's timer back on, because the error path below switches both timers off
@@ -376,14 +376,14 @@ oprava:
         data.Dispose()
         bitmap3.Dispose()
         Exit Function
-' Both timers are stopped before the dialog. Retry re-runs this method with the same FileWall;
-' Cancel goes through the full stop in Button4_Click.
+' Both timers are stopped before the dialog. Retry re-runs this method with the same FileWall
+' and hands back its result; Cancel goes through the full stop in Button4_Click and returns 1.
 oprava:
         Timer1.Enabled = False
         Timer2.Enabled = False
         Dim msg As DialogResult = MsgBox("Read data error", MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation, "Error")
-        If msg = DialogResult.Cancel Then Button4_Click(Me, EventArgs.Empty)
-        If msg = DialogResult.Retry Then PictureSettings()
+        If msg = DialogResult.Cancel Then Button4_Click(Me, EventArgs.Empty) : Return 1
+        If msg = DialogResult.Retry Then Return PictureSettings()
     End Function
     ''' <summary>
     ''' The registry is updated only after the rendered copy has been saved. The value written is
@@ -442,11 +442,12 @@ oprava:
         ChangeWall()
     End Sub
     ''' <summary>
-    ''' Start. Resets the sequence, chooses the output files, starts the timer for the selected
-    ''' mode, saves settings and locks the editing controls.
+    ''' Start. Resets the sequence and the random round, chooses the output files, starts the timer
+    ''' for the selected mode, saves settings and locks the editing controls.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt1.Click
         x = -1
+        availableNumbers.Clear()
         If CheckBox9.Checked = True Then
             NewCopy = "\Windows\HomeBackground.img"
             ' For example, on a 480x640 screen the TouchFlo copy goes to HomeBackground.img and

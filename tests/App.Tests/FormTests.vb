@@ -7,6 +7,10 @@ Public Class FormTests
     Private ReadOnly exeFolder As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
     Private main As Form1
 
+    Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc" (ByVal oldfd As Integer, ByVal newfd As Integer) As Integer
+    Private Declare Function close Lib "libc" (ByVal fd As Integer) As Integer
+
     Public Sub New()
         Directory.CreateDirectory(folder)
         For Each name As String In {"filedata.dat", "timerdata.dat", "timedata.dat", "coldata.dat"}
@@ -55,8 +59,9 @@ Public Class FormTests
         target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {Nothing, EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs action and answers each message box it shows with result; returns their texts.</summary>
-    Private Shared Function Answer(ByVal result As DialogResult, ByVal action As Action) As List(Of String)
+    ''' <summary>Runs action and answers the message boxes it shows with results in turn, the last
+    ''' one repeating; returns their texts.</summary>
+    Private Shared Function Answer(ByVal results As DialogResult(), ByVal action As Action) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New Timer()
         timer.Interval = 100
@@ -64,7 +69,7 @@ Public Class FormTests
                                    For Each box As Form In Application.OpenForms
                                        If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
                                            texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
-                                           box.DialogResult = result
+                                           box.DialogResult = results(Math.Min(texts.Count, results.Length) - 1)
                                            Exit For
                                        End If
                                    Next
@@ -138,7 +143,7 @@ Public Class FormTests
         My.Forms.Form3.TrackBar2.Value = 22
         My.Forms.Form3.TrackBar3.Value = 33
 
-        Assert.Equal({"Are you sure?"}, Answer(DialogResult.Yes, Sub() Click(main, "Button5_Click")))
+        Assert.Equal({"Are you sure?"}, Answer({DialogResult.Yes}, Sub() Click(main, "Button5_Click")))
         Reset()
         main = My.Forms.Form1
         main.loadx()
@@ -164,7 +169,7 @@ Public Class FormTests
         Picture(Path.Combine("pics", "f.tif"), 4, 4)
         Dim below As String = Picture(Path.Combine("pics", "sub", "g.jpg"), 4, 4)
         Dim form2 As Form2 = My.Forms.Form2
-        Assert.Empty(Answer(DialogResult.OK, Sub() form2.Show()))
+        Assert.Empty(Answer({DialogResult.OK}, Sub() form2.Show()))
         Dim node As TreeNode = form2.TreeView1.Nodes(0)
         For Each segment As String In Path.Combine(folder, "pics").Split({Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
             node.Expand()
@@ -255,18 +260,33 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub RandomModeShowsEachPictureOnceARound()
+    Public Sub RandomModeShowsEachPictureOnceARoundAndStartBeginsANewRound()
         Dim pictures As String() = {Picture("0.png", 4, 4), Picture("1.png", 4, 4), Picture("2.png", 4, 4)}
+        Dim ticks = Function(count As Integer) As List(Of String)
+                        Dim shown As New List(Of String)
+                        For i As Integer = 1 To count
+                            Click(main, "Timer1_Tick")
+                            shown.Add(CStr(Registry.GetValue(Today, "Wall", Nothing)))
+                        Next
+                        Return shown
+                    End Function
         main.ListBox1.Items.AddRange(pictures)
         main.CheckBox1.Checked = True
         For round As Integer = 1 To 2
-            Dim shown As New List(Of String)
-            For i As Integer = 1 To 3
-                Click(main, "Timer1_Tick")
-                shown.Add(CStr(Registry.GetValue(Today, "Wall", Nothing)))
-            Next
-            Assert.Equal(pictures, shown.OrderBy(Function(name) name))
+            Assert.Equal(pictures, ticks(3).OrderBy(Function(name) name))
         Next
+
+        ' One tick into a round of four leaves three positions, at least one past a list of two.
+        main.ListBox1.Items.Add(Picture("3.png", 4, 4))
+        ticks(1)
+        Click(main, "Button4_Click")
+        Click(main, "Button7_Click")
+        Dim fresh As String() = {Picture("d.png", 4, 4), Picture("e.png", 4, 4)}
+        main.ListBox1.Items.AddRange(fresh)
+        Click(main, "Button1_Click")
+        Dim shownAfterStart As List(Of String) = ticks(3)
+        Assert.Equal(fresh, shownAfterStart.Take(2).OrderBy(Function(name) name))
+        Assert.Contains(shownAfterStart(2), fresh)
     End Sub
 
     <Fact>
@@ -287,7 +307,7 @@ Public Class FormTests
     <Fact>
     Public Sub StartRefusesFewerThanTwoPicturesRaisesShortIntervalsToThirtySecondsAndStopUnlocks()
         main.ListBox1.Items.Add(Picture("a.png", 4, 4))
-        Assert.Equal({"Add two or more images!"}, Answer(DialogResult.OK, Sub() Click(main, "Button1_Click")))
+        Assert.Equal({"Add two or more images!"}, Answer({DialogResult.OK}, Sub() Click(main, "Button1_Click")))
         Assert.False(main.Timer1.Enabled)
         Assert.DoesNotContain(False, Locked())
 
@@ -331,8 +351,17 @@ Public Class FormTests
 
     <Fact>
     Public Sub MinimizeCallsShowWindow()
+        Dim log As String = Path.Combine(folder, "stdout.txt")
         main.Show()
-        Click(main, "Button13_Click")
+        ' The coredll stand-in prints each call on the process's standard output, file descriptor 1.
+        Dim saved As Integer = dup(1)
+        Using output As New FileStream(log, FileMode.Create)
+            dup2(output.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
+            Click(main, "Button13_Click")
+            dup2(saved, 1)
+        End Using
+        close(saved)
+        Assert.Contains("ShowWindow " & main.Handle.ToInt64() & " 6", File.ReadAllLines(log))
         main.Hide()
     End Sub
 
@@ -340,16 +369,21 @@ Public Class FormTests
     Public Sub AnUnreadablePictureOrAFailedSaveStopsTheChangerWithItsMessage()
         Dim bad As String = Path.Combine(folder, "bad.jpg")
         File.WriteAllText(bad, "not a picture")
-        SetField("FileWall", bad)
-        main.Timer1.Enabled = True
-        Assert.Equal({"Read data error"}, Answer(DialogResult.Cancel, Sub() main.PictureSettings()))
-        Assert.False(main.Timer1.Enabled)
-        Assert.Equal("Stopped", main.Label1.Text)
+        main.ListBox1.Items.Add(bad)
+        Registry.SetValue(Today, "Wall", "None")
+        main.Label14.Text = "None"
+        For Each answers As DialogResult() In {New DialogResult() {DialogResult.Cancel}, New DialogResult() {DialogResult.Retry, DialogResult.Cancel}}
+            main.Timer1.Enabled = True
+            Assert.Equal(Enumerable.Repeat("Read data error", answers.Length), Answer(answers, Sub() Click(main, "Timer1_Tick")))
+            Assert.False(main.Timer1.Enabled)
+            Assert.Equal("Stopped", main.Label1.Text)
+            Assert.Equal({"None", "None", "0"}, {Registry.GetValue(Today, "Wall", Nothing), main.Label14.Text, main.Label17.Text})
+        Next
 
         SetField("FileWall", Picture("a.png", 4, 4))
         SetField("NewCopy", Path.Combine(folder, "missing", "copy.jpg"))
         Registry.SetValue(Today, "Wall", "None")
-        Dim texts As List(Of String) = Answer(DialogResult.OK, Sub() main.ChangeWall())
+        Dim texts As List(Of String) = Answer({DialogResult.OK}, Sub() main.ChangeWall())
         Assert.StartsWith("Out of Memory or ", texts.Last())
         Assert.False(main.Timer1.Enabled)
         Assert.Equal("None", Registry.GetValue(Today, "Wall", Nothing))
