@@ -143,6 +143,9 @@ Public Class Form1
         Button1.BackColor = background
         Exit Function
 oprava:
+        ' A reader that the error left open is closed, so savex can write its file again.
+        If f IsNot Nothing Then f.Close()
+        If dc IsNot Nothing Then dc.Close()
     End Function
     ''' <summary>
     ''' Writes every setting back in the order loadx reads it. If no radio button is checked, the
@@ -372,9 +375,9 @@ oprava:
         Dim rd As Double 'promena pro navrato hodotu
         ' Only this call's result is checked. The per-mode savepic calls above ignore theirs.
         rd = savepic(bitmap3)
-        If rd = 1 Then Return 1
         data.Dispose()
         bitmap3.Dispose()
+        If rd = 1 Then Return 1
         Exit Function
 ' Both timers are stopped before the dialog. Retry re-runs this method with the same FileWall
 ' and hands back its result; Cancel goes through the full stop in Button4_Click and returns 1.
@@ -631,8 +634,8 @@ oprava:
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker1.Value.Hour * 60) + DateTimePicker1.Value.Minute And (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker6.Value.Hour * 60) + DateTimePicker6.Value.Minute Then
                     ' If the picture is already set under either registry key, nothing is
                     ' rendered. This stops the 1-second tick from redrawing the same wallpaper.
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img1 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img1 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img1 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img1 Then
                     Else
                         FileWall = img1
                         ChangeWall()
@@ -642,8 +645,8 @@ oprava:
                 ' Otherwise the window crosses midnight. For example, 22:00-06:00 is active from
                 ' 1320 minutes or before 360 minutes. Equal start and end times match all day.
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker1.Value.Hour * 60) + DateTimePicker1.Value.Minute Or (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker6.Value.Hour * 60) + DateTimePicker6.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img1 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img1 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img1 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img1 Then
                     Else
                         FileWall = img1
                         ChangeWall()
@@ -654,8 +657,8 @@ oprava:
         If CheckBox3.Checked = True Then
             If DateTimePicker2.Value < DateTimePicker7.Value Then
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker2.Value.Hour * 60) + DateTimePicker2.Value.Minute And (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker7.Value.Hour * 60) + DateTimePicker7.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img2 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img2 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img2 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img2 Then
                     Else
                         FileWall = img2
                         ChangeWall()
@@ -663,8 +666,8 @@ oprava:
                 End If
             Else
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker2.Value.Hour * 60) + DateTimePicker2.Value.Minute Or (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker7.Value.Hour * 60) + DateTimePicker7.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img2 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img2 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img2 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img2 Then
                     Else
                         FileWall = img2
                         ChangeWall()
@@ -675,8 +678,8 @@ oprava:
         If CheckBox4.Checked = True Then
             If DateTimePicker3.Value < DateTimePicker8.Value Then
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker3.Value.Hour * 60) + DateTimePicker3.Value.Minute And (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker8.Value.Hour * 60) + DateTimePicker8.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img3 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img3 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img3 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img3 Then
                     Else
                         FileWall = img3
                         ChangeWall()
@@ -684,8 +687,8 @@ oprava:
                 End If
             Else
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker3.Value.Hour * 60) + DateTimePicker3.Value.Minute Or (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker8.Value.Hour * 60) + DateTimePicker8.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img3 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img3 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img3 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img3 Then
                     Else
                         FileWall = img3
                         ChangeWall()
@@ -696,8 +699,8 @@ oprava:
         If CheckBox5.Checked = True Then
             If DateTimePicker4.Value < DateTimePicker9.Value Then
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker4.Value.Hour * 60) + DateTimePicker4.Value.Minute And (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker9.Value.Hour * 60) + DateTimePicker9.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img4 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img4 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img4 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img4 Then
                     Else
                         FileWall = img4
                         ChangeWall()
@@ -705,8 +708,8 @@ oprava:
                 End If
             Else
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker4.Value.Hour * 60) + DateTimePicker4.Value.Minute Or (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker9.Value.Hour * 60) + DateTimePicker9.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img4 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img4 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img4 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img4 Then
                     Else
                         FileWall = img4
                         ChangeWall()
@@ -717,8 +720,8 @@ oprava:
         If CheckBox6.Checked = True Then
             If DateTimePicker5.Value < DateTimePicker10.Value Then
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker5.Value.Hour * 60) + DateTimePicker5.Value.Minute And (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker10.Value.Hour * 60) + DateTimePicker10.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img5 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img5 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img5 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img5 Then
                     Else
                         FileWall = img5
                         ChangeWall()
@@ -726,8 +729,8 @@ oprava:
                 End If
             Else
                 If (DateTime.Now.Hour * 60) + DateTime.Now.Minute >= (DateTimePicker5.Value.Hour * 60) + DateTimePicker5.Value.Minute Or (DateTime.Now.Hour * 60) + DateTime.Now.Minute < (DateTimePicker10.Value.Hour * 60) + DateTimePicker10.Value.Minute Then
-                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None").ToString = img5 Then
-                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None").ToString = img5 Then
+                    If Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "None")?.ToString = img5 Then
+                    ElseIf Registry.GetValue("HKEY_CURRENT_USER\Software\HTC\Manila\", "HomeBackgroundPath", "None")?.ToString = img5 Then
                     Else
                         FileWall = img5
                         ChangeWall()

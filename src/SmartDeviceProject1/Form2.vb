@@ -73,7 +73,8 @@ EndSub:
     End Function
 
     Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
-        If CheckBox1.Checked = True Then
+        ' The root node has no Tag, so it, like no selection at all, goes to Add and its message.
+        If CheckBox1.Checked = True AndAlso TreeView1.SelectedNode?.Tag IsNot Nothing Then
             GetFiles(TreeView1.SelectedNode.Tag.ToString & Path.DirectorySeparatorChar)
         Else
             Add()

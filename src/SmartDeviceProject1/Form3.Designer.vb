@@ -43,14 +43,14 @@ Partial Class Form3
         '
         Me.TrackBar1.Location = New System.Drawing.Point(17, 29)
         Me.TrackBar1.Maximum = 255
-        Me.TrackBar1.Minimum = 1
+        Me.TrackBar1.Minimum = 0
         Me.TrackBar1.Name = "TrackBar1"
         Me.TrackBar1.Orientation = System.Windows.Forms.Orientation.Vertical
         Me.TrackBar1.Size = New System.Drawing.Size(34, 221)
         Me.TrackBar1.TabIndex = 8
         Me.TrackBar1.TickFrequency = 5
         Me.TrackBar1.TickStyle = System.Windows.Forms.TickStyle.Both
-        Me.TrackBar1.Value = 1
+        Me.TrackBar1.Value = 0
         '
         'Label1
         '
@@ -70,14 +70,14 @@ Partial Class Form3
         '
         Me.TrackBar2.Location = New System.Drawing.Point(95, 29)
         Me.TrackBar2.Maximum = 255
-        Me.TrackBar2.Minimum = 1
+        Me.TrackBar2.Minimum = 0
         Me.TrackBar2.Name = "TrackBar2"
         Me.TrackBar2.Orientation = System.Windows.Forms.Orientation.Vertical
         Me.TrackBar2.Size = New System.Drawing.Size(34, 221)
         Me.TrackBar2.TabIndex = 11
         Me.TrackBar2.TickFrequency = 5
         Me.TrackBar2.TickStyle = System.Windows.Forms.TickStyle.Both
-        Me.TrackBar2.Value = 1
+        Me.TrackBar2.Value = 0
         '
         'Label3
         '
@@ -90,14 +90,14 @@ Partial Class Form3
         '
         Me.TrackBar3.Location = New System.Drawing.Point(185, 29)
         Me.TrackBar3.Maximum = 255
-        Me.TrackBar3.Minimum = 1
+        Me.TrackBar3.Minimum = 0
         Me.TrackBar3.Name = "TrackBar3"
         Me.TrackBar3.Orientation = System.Windows.Forms.Orientation.Vertical
         Me.TrackBar3.Size = New System.Drawing.Size(37, 221)
         Me.TrackBar3.TabIndex = 14
         Me.TrackBar3.TickFrequency = 5
         Me.TrackBar3.TickStyle = System.Windows.Forms.TickStyle.Both
-        Me.TrackBar3.Value = 1
+        Me.TrackBar3.Value = 0
         '
         'Form3
         '

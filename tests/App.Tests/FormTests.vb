@@ -185,6 +185,11 @@ Public Class FormTests
         Click(form2, "MenuItem2_Click")
         Assert.Equal(pictures.Concat({below}), main.ListBox1.Items.Cast(Of String)().OrderBy(Function(name) name))
         Assert.Equal("6", main.Label18.Text)
+        For Each selected As TreeNode In {form2.TreeView1.Nodes(0), Nothing}
+            form2.TreeView1.SelectedNode = selected
+            Assert.Equal({"Error - Directory not valid"}, Answer({DialogResult.OK}, Sub() Click(form2, "MenuItem2_Click")))
+            Assert.Equal("6", main.Label18.Text)
+        Next
 
         main.ListBox1.SelectedIndex = 0
         Click(main, "Button2_Click")
