@@ -15,6 +15,7 @@ class SettingsFormCopy : IDisposable
    public bool recurse, timed;
    public int hours, minutes, seconds;
    public ListBox.ObjectCollection items;
+   private ListBox owner;
    //
    // Member functions
    // 
@@ -24,8 +25,9 @@ class SettingsFormCopy : IDisposable
       ListBox.ObjectCollection listItems)
    {
       // The items go into a collection owned by a new ListBox, so edits to the dialog's list do
-      // not change this snapshot. The item objects themselves are shared.
-      items = new ListBox.ObjectCollection(new ListBox(),listItems);
+      // not change this snapshot. The item objects themselves are shared. Dispose releases the
+      // ListBox.
+      items = new ListBox.ObjectCollection(owner = new ListBox(),listItems);
       this.recurse = isRecursive; this.timed = isTimed;
       // Plain values, copied at construction.
       this.hours = numHours; this.minutes = numMinutes; this.seconds = numSeconds;
@@ -34,9 +36,10 @@ class SettingsFormCopy : IDisposable
    {
       if (disposing)
       {
-         IDisposable del = items as IDisposable;
+         IDisposable del = owner;
          if (del != null) { del.Dispose(); }
          items = null;
+         owner = null;
       }
    }
    public void Dispose()

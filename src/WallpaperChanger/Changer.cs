@@ -69,19 +69,24 @@ namespace WallpaperChanger
          //
          // Now we set all the images
          //
-         if (images.Count != 0) { images.Clear(); images.TrimExcess(); }
-         foreach (string curDirectory in dList)
+         // images is locked wherever it changes or a picture is drawn from it, because the
+         // changer thread and the watchers' threads use it too.
+         lock (images)
          {
-            //
-            // Add only the files from the directories on the dList list.
-            //
-            string[] files = Directory.GetFiles(curDirectory,"*.????", searchOption);
-            // addImage rejects unsupported extensions and duplicates, so the search pattern only
-            // narrows the listing.
-            for (int j = 0; j < files.Length; ++j)
-            { addImage(files[j]); }
+            if (images.Count != 0) { images.Clear(); images.TrimExcess(); }
+            foreach (string curDirectory in dList)
+            {
+               //
+               // Add only the files from the directories on the dList list.
+               //
+               string[] files = Directory.GetFiles(curDirectory,"*.????", searchOption);
+               // addImage rejects unsupported extensions and duplicates, so the search pattern only
+               // narrows the listing.
+               for (int j = 0; j < files.Length; ++j)
+               { addImage(files[j]); }
+            }
+            images.TrimExcess();
          }
-         images.TrimExcess();
          //
          // Let's set our file system watchers
          //
@@ -130,12 +135,22 @@ namespace WallpaperChanger
          // Needs at least one image. With an empty list, Next(0) returns 0 and images[0] throws.
          int next = images.Count;
          int rand = randomNumber.Next(next);
-         Bitmap nextImage = new Bitmap(images[rand]);
-         // Converted to BMP and saved over the previous file at imageDest each time.
-         nextImage.Save(imageDest,ImageFormat.Bmp);
-         // The system reads the file at imageDest, so the save above must finish first.
-         NativeMethod.SystemParametersInfo(20, 0, imageDest, 0x1 | 0x2);
-         if (nextImage != null) { nextImage.Dispose(); }
+         Bitmap nextImage;
+         // A picture that is gone or can't be read as an image, for example one still being
+         // copied in, leaves the wallpaper as it is until the next pass.
+         try { nextImage = new Bitmap(images[rand]); }
+         catch (ArgumentException) { return; }
+         try
+         {
+            // Converted to BMP and saved over the previous file at imageDest each time.
+            nextImage.Save(imageDest,ImageFormat.Bmp);
+            // The system reads the file at imageDest, so the save above must finish first.
+            NativeMethod.SystemParametersInfo(20, 0, imageDest, 0x1 | 0x2);
+         }
+         finally
+         {
+            if (nextImage != null) { nextImage.Dispose(); }
+         }
       }
       //
       // Even though this class isn't homemade IDisposable, it still follows
@@ -146,6 +161,7 @@ namespace WallpaperChanger
          if (disposing)
          {
             imageDest = null;
+            foreach (FileSystemWatcher oldWatcher in theWatchers) { oldWatcher.Dispose(); }
          }
       }
       public void Dispose()
@@ -158,21 +174,30 @@ namespace WallpaperChanger
       //
       void OnCreated(object sender, FileSystemEventArgs e)
       {
-         addImage(e.FullPath);
+         lock (images)
+         {
+            addImage(e.FullPath);
+         }
       }
       void OnDeleted(object sender, FileSystemEventArgs e)
       {
-         string curFile = e.FullPath;
-         // This shouldn't affect us if this file is in multiple directories.
-         if (images.Contains(curFile)) { images.Remove(curFile); }
+         lock (images)
+         {
+            string curFile = e.FullPath;
+            // This shouldn't affect us if this file is in multiple directories.
+            if (images.Contains(curFile)) { images.Remove(curFile); }
+         }
       }
       void OnRenamed(object sender, RenamedEventArgs e)
       {
-         string oldFile = e.OldFullPath;
-         if(images.Contains(oldFile)) { images.Remove(oldFile); }
-         // Renaming to a supported extension adds the file, and renaming away from one only
-         // removes it.
-         addImage(e.FullPath);
+         lock (images)
+         {
+            string oldFile = e.OldFullPath;
+            if(images.Contains(oldFile)) { images.Remove(oldFile); }
+            // Renaming to a supported extension adds the file, and renaming away from one only
+            // removes it.
+            addImage(e.FullPath);
+         }
       }
       public Changer()
       {

@@ -42,19 +42,23 @@ namespace WallpaperChanger
 						interval = (uint)rand.Next(24*60*60*1000);
 					}
 
-					// change picture
-					if (images.Count == 0)
+					// change picture; the lock keeps the watchers and setAll from changing the list
+					// between the count and the pick.
+					lock (images)
 					{
-						// Posted to the thread that runs the message loop, the only one whose windows
-						// are shown and clicked here.
-						ui.Post(delegate
+						if (images.Count == 0)
 						{
-							nIcon.ShowBalloonTip(1000, "No Pictures", "No images were set to change the desktop wallpaper.\n" +
-												 "Click here to set your directories.", ToolTipIcon.Error);
-						}, null);
+							// Posted to the thread that runs the message loop, the only one whose
+							// windows are shown and clicked here.
+							ui.Post(delegate
+							{
+								nIcon.ShowBalloonTip(1000, "No Pictures", "No images were set to change the desktop wallpaper.\n" +
+													 "Click here to set your directories.", ToolTipIcon.Error);
+							}, null);
+						}
+						else
+							changeWallpaper();
 					}
-					else
-						changeWallpaper();
 
 					// sleep
 					Monitor.Enter(nIcon);

@@ -562,9 +562,9 @@ namespace WallpaperChanger
 
 				// Parse and set random / timed check boxes
 				if (Boolean.Parse(nList.SelectSingleNode(random.Name).InnerText) == true)
-					random.Select();
+					random.Checked = true;
 				else
-					timed.Select();
+					timed.Checked = true;
 
 				nList = nList.SelectSingleNode(timed.Name);
 
@@ -583,7 +583,7 @@ namespace WallpaperChanger
 				// With no file, the defaults are timed, recursive and 0:05:00, which passes
 				// handleInvalidInput's zero check.
 				recurse.Checked = true;
-				timed.Select();
+				timed.Checked = true;
 				numHours.Value = hourDefault;
 				numMinutes.Value = minuteDefault;
 				numSeconds.Value = hourDefault;

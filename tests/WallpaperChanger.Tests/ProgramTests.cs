@@ -152,6 +152,15 @@ public class ProgramTests : IDisposable
 	[Fact]
 	public void OnePassWritesOneOfTheImagesAsBmp()
 	{
+		// A picture that can't be read leaves the wallpaper as it is.
+		File.WriteAllText(Path.Combine(Folder("b"), "bad.jpg"), "not a picture");
+		WriteSettings(false, 0, 5, 0, true, Path.Combine(dir, "b"));
+		using (Program program = new Program())
+		{
+			program.changeWallpaper();
+			Assert.Equal(0, Wallpaper(program));
+		}
+
 		string a = Folder("a", "1.jpg", "2.gif");
 		WriteSettings(false, 0, 5, 0, true, a);
 		using (Program program = new Program())
