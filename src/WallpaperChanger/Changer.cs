@@ -46,7 +46,7 @@ namespace WallpaperChanger
          searchOption = (isRecursive) ? SearchOption.AllDirectories : SearchOption.TopDirectoryOnly;
          //
          // We need to set the directories. We'll know the directories are good, because
-         // the same thing happened in MainForm->addButton_Click(object sender, EventArgs e)
+         // the same thing happened in SettingsForm.addButton_Click(object sender, EventArgs e)
          // and there was a check to ensure we're only choosing valid directories
          //
          if (dList.Count != 0) { dList.Clear(); dList.TrimExcess(); }

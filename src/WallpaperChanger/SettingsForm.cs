@@ -327,7 +327,7 @@ namespace WallpaperChanger
 			this.remove.TabIndex = 2;
 			this.remove.Text = "Remove";
 			this.remove.UseVisualStyleBackColor = true;
-			this.remove.Click += new System.EventHandler(removee_Click);
+			this.remove.Click += new System.EventHandler(removeButton_Click);
 			// 
 			// add
 			// 
@@ -339,7 +339,7 @@ namespace WallpaperChanger
 			this.add.TabIndex = 1;
 			this.add.Text = "Add";
 			this.add.UseVisualStyleBackColor = true;
-			this.add.Click += new System.EventHandler(addd_Click);
+			this.add.Click += new System.EventHandler(addButton_Click);
 			// 
 			// otherPage
 			// 
@@ -701,7 +701,7 @@ namespace WallpaperChanger
 			msgLabel.Text = "";
 		}
 
-		private void addd_Click(object sender, EventArgs e)
+		private void addButton_Click(object sender, EventArgs e)
 		{
 			using(FolderBrowserDialog dialog = new FolderBrowserDialog())
 			{
@@ -724,7 +724,7 @@ namespace WallpaperChanger
 			}
 		}
 
-		private void removee_Click(object sender, EventArgs e)
+		private void removeButton_Click(object sender, EventArgs e)
 		{
 			if (dList.SelectedItems.Count == 0)
 				return;

@@ -303,7 +303,7 @@ public class ProgramTests : IDisposable
 			ListBox list = Field<ListBox>(form, "dList");
 			list.SetSelected(0, true);
 			list.SetSelected(2, true);
-			Click(form, "removee_Click");
+			Click(form, "removeButton_Click");
 			Assert.Equal(new object[] { "b" }, form.getItems().Cast<object>());
 		}
 	}
@@ -323,7 +323,7 @@ public class ProgramTests : IDisposable
 				browser.SelectedPath = a;
 				shown.DialogResult = DialogResult.OK;
 			});
-			Click(form, "addd_Click");
+			Click(form, "addButton_Click");
 			Assert.Equal("Duplicate. This directory has already been selected.", Field<Label>(form, "msgLabel").Text);
 			Assert.Equal(1, form.getItems().Count);
 		}
