@@ -36,8 +36,7 @@ class SettingsFormCopy : IDisposable
    {
       if (disposing)
       {
-         IDisposable del = owner;
-         if (del != null) { del.Dispose(); }
+         if (owner != null) { owner.Dispose(); }
          items = null;
          owner = null;
       }

@@ -117,8 +117,8 @@ namespace WallpaperChanger
       public void addImage(string fileName)
       {
          FileInfo imageInfo = new FileInfo(fileName);
-         bool isGood = (supportedExt.BinarySearch(imageInfo.Extension,
-            StringComparer.CurrentCultureIgnoreCase) >= 0) ? true : false;
+         bool isGood = supportedExt.BinarySearch(imageInfo.Extension,
+            StringComparer.CurrentCultureIgnoreCase) >= 0;
          // Contains is case-sensitive, so the same path with different letter case is added twice.
          if (isGood && !images.Contains(fileName)) { images.Add(fileName); }
       }
@@ -133,8 +133,7 @@ namespace WallpaperChanger
          //
          Random randomNumber = new Random();
          // Needs at least one image. With an empty list, Next(0) returns 0 and images[0] throws.
-         int next = images.Count;
-         int rand = randomNumber.Next(next);
+         int rand = randomNumber.Next(images.Count);
          Bitmap nextImage;
          // A picture that is gone or can't be read as an image, for example one still being
          // copied in, leaves the wallpaper as it is until the next pass.

@@ -552,10 +552,9 @@ namespace WallpaperChanger
 				                                                                                       StringSplitOptions.RemoveEmptyEntries);
 				for (int i = 0; i < itemArr.Length; i++)
 				{
-					string item = itemArr[i];
 					// Entries are split on CR and LF, so a path containing either character cannot
 					// round-trip.
-					dList.Items.Add(item.TrimEnd(Environment.NewLine.ToCharArray()));
+					dList.Items.Add(itemArr[i].TrimEnd(Environment.NewLine.ToCharArray()));
 				}
 
 				XmlNode nList = xmlDoc.DocumentElement.SelectSingleNode(interval.Name);
@@ -650,10 +649,9 @@ namespace WallpaperChanger
 				dList.Items.CopyTo(itemArr, 0);
 				for (int i = 0; i < itemArr.Length; i++)
 				{
-					object item = itemArr[i];
 					// Each directory is followed by a newline; an empty list writes an empty
 					// element, though handleInvalidInput already blocks that case.
-					writer.WriteString((string)item);
+					writer.WriteString((string)itemArr[i]);
 					writer.WriteString(Environment.NewLine);
 				}
 				writer.WriteEndElement();
