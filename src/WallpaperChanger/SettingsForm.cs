@@ -557,22 +557,22 @@ namespace WallpaperChanger
 					dList.Items.Add(itemArr[i].TrimEnd(Environment.NewLine.ToCharArray()));
 				}
 
-				XmlNode nList = xmlDoc.DocumentElement.SelectSingleNode(interval.Name);
+				XmlNode node = xmlDoc.DocumentElement.SelectSingleNode(interval.Name);
 
 				// Parse and set random / timed check boxes
-				if (Boolean.Parse(nList.SelectSingleNode(random.Name).InnerText) == true)
+				if (Boolean.Parse(node.SelectSingleNode(random.Name).InnerText) == true)
 					random.Checked = true;
 				else
 					timed.Checked = true;
 
-				nList = nList.SelectSingleNode(timed.Name);
+				node = node.SelectSingleNode(timed.Name);
 
 				// Attributes are read by position, not name, so the order written in save_Click
 				// (hours, minutes, seconds) must be kept. A value above a control's Maximum
 				// throws.
-				numHours.Value = Decimal.Parse(nList.Attributes[0].Value);
-				numMinutes.Value = Decimal.Parse(nList.Attributes[1].Value);
-				numSeconds.Value = Decimal.Parse(nList.Attributes[2].Value);
+				numHours.Value = Decimal.Parse(node.Attributes[0].Value);
+				numMinutes.Value = Decimal.Parse(node.Attributes[1].Value);
+				numSeconds.Value = Decimal.Parse(node.Attributes[2].Value);
 
 				// Parse recursive value and set check box
 				recurse.Checked = Boolean.Parse(xmlDoc.DocumentElement.SelectSingleNode(recurse.Name).InnerText);
