@@ -282,7 +282,7 @@ oprava:
         Catch
             ' A failed save stops the changer first, so the timers do not keep retrying the same
             ' write.
-            Button4_Click(Me, EventArgs.Empty)
+            bt4_Click(Me, EventArgs.Empty)
             MsgBox("Out of Memory or " & NewCopy & " And " & NewCopy1 & " is Read Only!!!", MsgBoxStyle.Exclamation, "Error")
             Return 1
         End Try
@@ -380,12 +380,12 @@ oprava:
         If rd = 1 Then Return 1
         Exit Function
 ' Both timers are stopped before the dialog. Retry re-runs this method with the same FileWall
-' and hands back its result; Cancel goes through the full stop in Button4_Click and returns 1.
+' and hands back its result; Cancel goes through the full stop in bt4_Click and returns 1.
 oprava:
         Timer1.Enabled = False
         Timer2.Enabled = False
         Dim msg As DialogResult = MsgBox("Read data error", MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation, "Error")
-        If msg = DialogResult.Cancel Then Button4_Click(Me, EventArgs.Empty) : Return 1
+        If msg = DialogResult.Cancel Then bt4_Click(Me, EventArgs.Empty) : Return 1
         If msg = DialogResult.Retry Then Return PictureSettings()
     End Function
     ''' <summary>
@@ -448,7 +448,7 @@ oprava:
     ''' Start. Resets the sequence and the random round, chooses the output files, starts the timer
     ''' for the selected mode, saves settings and locks the editing controls.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt1.Click
+    Private Sub bt1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt1.Click
         x = -1
         availableNumbers.Clear()
         If CheckBox9.Checked = True Then
@@ -508,12 +508,12 @@ oprava:
         PictureBox2.Image = ImageList1.Images.Item(1)
         Label1.Text = "Running"
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt2.Click
+    Private Sub bt2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt2.Click
         On Error Resume Next
         ListBox1.Items.Remove(ListBox1.SelectedItem)
         Label18.Text = ListBox1.Items.Count.ToString
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt3.Click
+    Private Sub bt3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt3.Click
         bt3.Enabled = False
         Form2.Show()
         bt3.Enabled = True
@@ -522,7 +522,7 @@ oprava:
     ''' Stop. Undoes the locking done by Start. It is also called from savepic and PictureSettings
     ''' when an error occurs.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt4.Click
+    Private Sub bt4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt4.Click
         Timer2.Enabled = False
         Timer1.Enabled = False
         NumericUpDown1.Enabled = True
@@ -576,7 +576,7 @@ oprava:
         Label14.Text = Path.GetFileNameWithoutExtension(Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Today\", "Wall", "N/A"))
         Label18.Text = ListBox1.Items.Count.ToString
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt5.Click
+    Private Sub bt5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt5.Click
         Dim msg As Integer = MsgBox("Are you sure?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Exit")
         If msg = vbYes Then
             Timer1.Enabled = False
@@ -588,7 +588,7 @@ oprava:
     ''' Adds one file. The same path can be added more than once. Errors from the dialog are
     ''' ignored.
     ''' </summary>
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt6.Click
+    Private Sub bt6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt6.Click
         On Error GoTo oprava
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             ListBox1.Items.Add(OpenFileDialog1.FileName)
@@ -598,7 +598,7 @@ oprava:
         End If
 oprava:
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt7.Click
+    Private Sub bt7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt7.Click
         ListBox1.Items.Clear()
         Label18.Text = ListBox1.Items.Count.ToString
     End Sub
@@ -779,7 +779,7 @@ oprava:
         End If
 oprava:
     End Sub
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt13.Click
+    Private Sub bt13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt13.Click
         ' Minimises instead of closing, so the timers keep running.
         ShowWindow(Me.Handle, SW_MINIMIZED)
     End Sub
@@ -865,7 +865,7 @@ oprava:
     Dim rng As Random = New Random()
     Dim index As Integer
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Form3.Show()
     End Sub
 

@@ -23,7 +23,7 @@ Public Class Form2
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The root node has no Tag, and its folders are read at once rather than lazily. The root
         ' and the separator are the host's: "\" on Windows.
         Dim TempNode As TreeNode = TreeView1.Nodes.Add("(Root)")

@@ -143,7 +143,7 @@ Public Class FormTests
         My.Forms.Form3.TrackBar2.Value = 22
         My.Forms.Form3.TrackBar3.Value = 33
 
-        Assert.Equal({"Are you sure?"}, Answer({DialogResult.Yes}, Sub() Click(main, "Button5_Click")))
+        Assert.Equal({"Are you sure?"}, Answer({DialogResult.Yes}, Sub() Click(main, "bt5_Click")))
         Reset()
         main = My.Forms.Form1
         main.loadx()
@@ -192,9 +192,9 @@ Public Class FormTests
         Next
 
         main.ListBox1.SelectedIndex = 0
-        Click(main, "Button2_Click")
+        Click(main, "bt2_Click")
         Assert.Equal("5", main.Label18.Text)
-        Click(main, "Button7_Click")
+        Click(main, "bt7_Click")
         Assert.Equal(0, main.ListBox1.Items.Count)
         Assert.Equal("0", main.Label18.Text)
     End Sub
@@ -284,11 +284,11 @@ Public Class FormTests
         ' One tick into a round of four leaves three positions, at least one past a list of two.
         main.ListBox1.Items.Add(Picture("3.png", 4, 4))
         ticks(1)
-        Click(main, "Button4_Click")
-        Click(main, "Button7_Click")
+        Click(main, "bt4_Click")
+        Click(main, "bt7_Click")
         Dim fresh As String() = {Picture("d.png", 4, 4), Picture("e.png", 4, 4)}
         main.ListBox1.Items.AddRange(fresh)
-        Click(main, "Button1_Click")
+        Click(main, "bt1_Click")
         Dim shownAfterStart As List(Of String) = ticks(3)
         Assert.Equal(fresh, shownAfterStart.Take(2).OrderBy(Function(name) name))
         Assert.Contains(shownAfterStart(2), fresh)
@@ -312,18 +312,18 @@ Public Class FormTests
     <Fact>
     Public Sub StartRefusesFewerThanTwoPicturesRaisesShortIntervalsToThirtySecondsAndStopUnlocks()
         main.ListBox1.Items.Add(Picture("a.png", 4, 4))
-        Assert.Equal({"Add two or more images!"}, Answer({DialogResult.OK}, Sub() Click(main, "Button1_Click")))
+        Assert.Equal({"Add two or more images!"}, Answer({DialogResult.OK}, Sub() Click(main, "bt1_Click")))
         Assert.False(main.Timer1.Enabled)
         Assert.DoesNotContain(False, Locked())
 
         main.ListBox1.Items.Add(Picture("b.png", 4, 4))
-        Click(main, "Button1_Click")
+        Click(main, "bt1_Click")
         Assert.True(main.Timer1.Enabled)
         Assert.Equal(30000, main.Timer1.Interval)
         Assert.DoesNotContain(True, Locked())
         Assert.Equal("Running", main.Label1.Text)
 
-        Click(main, "Button4_Click")
+        Click(main, "bt4_Click")
         Assert.False(main.Timer1.Enabled)
         Assert.DoesNotContain(False, Locked())
         Assert.Equal("Stopped", main.Label1.Text)
@@ -362,7 +362,7 @@ Public Class FormTests
         Dim saved As Integer = dup(1)
         Using output As New FileStream(log, FileMode.Create)
             dup2(output.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
-            Click(main, "Button13_Click")
+            Click(main, "bt13_Click")
             dup2(saved, 1)
         End Using
         close(saved)
