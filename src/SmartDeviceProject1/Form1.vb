@@ -429,7 +429,7 @@ oprava:
             ' FileWall.
             If availableNumbers.Count > 0 Then
                 index = rng.Next(0, availableNumbers.Count)
-                FileWall = ListBox1.Items.Item(availableNumbers(index).ToString())
+                FileWall = ListBox1.Items.Item(availableNumbers(index))
                 ' Removing the drawn index keeps it out of the rest of the round.
                 availableNumbers.RemoveAt(index)
             End If
